@@ -60,6 +60,7 @@ Option Explicit On
                     sData(intFileIndex) = oFile.ReadLine
                     intFileIndex = intFileIndex + 1
                 Loop
+                oFile.Close()
 
                 ' Settings load here because this branch ends the process before the GetSettings
                 ' call below.
@@ -76,7 +77,6 @@ Option Explicit On
                 End If
                 ' The output path swaps .TXT for .CBI wherever it appears in the path.
                 modMain.ConvertVCardToCSV(vCardObj, sFullPathToFile.Replace(".TXT", ".CBI"))
-                oFile.Close()
 
                 ' The icon is disposed before End so it does not linger in the tray.
                 Me.Close()
@@ -126,7 +126,7 @@ Option Explicit On
 
     Private Sub NotifyIcon1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseMove
         Try
-            idataClipboard = Clipboard.GetDataObject()
+            idataClipboard = If(Clipboard.GetDataObject(), New DataObject)
             If idataClipboard.GetDataPresent(DataFormats.UnicodeText) Then
                 Dim newToolTip As String = CStr(idataClipboard.GetData(DataFormats.UnicodeText))
 

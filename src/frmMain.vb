@@ -552,7 +552,7 @@ Imports System.Runtime.InteropServices
         End If
 
         ' Parse clipboard data
-        idataClipboard = Clipboard.GetDataObject
+        idataClipboard = If(Clipboard.GetDataObject, New DataObject)
         ' Formats are tried in order: Unicode text, RTF, OEM text, plain text. If none is present,
         ' the edit box keeps its text, but CleanupText still runs over it.
         If idataClipboard.GetDataPresent(DataFormats.UnicodeText) Then

@@ -804,7 +804,7 @@ Module modHelpers
 
         ' This is not wrapped in Try, so registry errors reach the caller. The value is named
         ' after ProductName, which RemoveFromStartup relies on.
-        regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+        regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
         regKey.SetValue(Windows.Forms.Application.ProductName, Windows.Forms.Application.ExecutablePath)
         regKey.Close()
 
@@ -855,10 +855,10 @@ Module modHelpers
                 .WriteLine(sText)
             End If
             .WriteLine(Now.ToShortTimeString & "." & Now.Millisecond.ToString)
-            sArr = st.ToString.Split(vbCrLf)
+            sArr = st.ToString.Split(vbCrLf.ToCharArray, StringSplitOptions.RemoveEmptyEntries)
             sReturn = sArr(2)
             .WriteLine(sReturn.Substring(sReturn.LastIndexOf(".")))
-            sArr = st.ToString.Split(vbCrLf)
+            sArr = st.ToString.Split(vbCrLf.ToCharArray, StringSplitOptions.RemoveEmptyEntries)
             sReturn = sArr(3)
             .WriteLine(sReturn.Substring(sReturn.LastIndexOf(".")))
             .Flush()

@@ -1,4 +1,4 @@
-Module modMain
+Partial Module modMain
     ''' <summary>
     ''' Each CR and each LF becomes its own space, so a CRLF pair turns into two spaces; nothing is
     ''' trimmed or collapsed.
@@ -7,16 +7,9 @@ Module modMain
         StripBreaks = Replace(Replace(source, Chr(13), " "), Chr(10), " ")
     End Function
 
-    Public bAbove, bRunningPreferences, bRightToLeft, bCloseWindow, bLoadWithWindows, bAutoSave As Boolean
+    Public bAbove, bRunningPreferences As Boolean
     Public lDifference As Long
-    Public lMinPhone As Long
-    Public bSplitNamesAtSecondSpace As Boolean
-    Public bOnTop As Boolean
-    Public bConfirmAddress As Boolean
-    Public bConfirmSave As Boolean
-    Public bShowTips As Boolean
     Public lTopAbove, lLeftAbove As Long
-    Public sIconFile As String
     Public sAddressFormat As String
 
     ''' <summary>
@@ -26,12 +19,7 @@ Module modMain
     Public sDeskPhoneStrings() As String
     Public sHomePhoneStrings() As String
     Public sFaxStrings() As String
-    Public sCompanyStrings() As String
-    Public sTitleStrings() As String
     Public sMobilePhoneStrings() As String
-    Public sEmailStrings() As String
-    Public sWebStrings() As String
-    Public sPagerStrings() As String
 
     Public Const ORG_PHONE As String = "ф"
     Public Const ORG_FAX As String = "Ō"

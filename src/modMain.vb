@@ -1,4 +1,4 @@
-<Serializable()> Friend Module modMain
+<Serializable()> Partial Friend Module modMain
 
     Public lMinPhone As Long
 
@@ -23,6 +23,9 @@
         Web
         First
         Last
+        WorkPhone = Work
+        MobilePhone = Mobile
+        HomePhone = Home
     End Enum
 
     Enum Guess
