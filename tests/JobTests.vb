@@ -239,6 +239,23 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub AMissingTipsFileIsReportedAndTheWindowStillOpens()
+        File.Move(Beside("tips.txt"), Beside("tips.moved"))
+        iLastTipShownDate = 0
+        Try
+            Using answers As New Answerer
+                Dim form As New frmMain With {.WindowState = FormWindowState.Normal}
+                form.Show()
+                Assert.Contains("Could not open the tips file.", answers.All)
+                Assert.True(form.Visible)
+                form.Close()
+            End Using
+        Finally
+            File.Move(Beside("tips.moved"), Beside("tips.txt"))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AboutShowsTheNameAndVersion()
         Dim form = OpenMain("Jane Doe")
         Using answers As New Answerer
