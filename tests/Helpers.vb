@@ -57,10 +57,10 @@ Friend Module Helpers
 
     ''' <summary>
     ''' Opens the main window on the given clipboard text (Nothing empties the clipboard) as the tray's
-    ''' Open does, with today's tip already shown.
+    ''' Open does; unless tipDue is set, today's tip counts as already shown.
     ''' </summary>
-    Public Function OpenMain(ByVal clip As String) As frmMain
-        iLastTipShownDate = Now.Day
+    Public Function OpenMain(ByVal clip As String, Optional ByVal tipDue As Boolean = False) As frmMain
+        iLastTipShownDate = If(tipDue, 0, Now.Day)
         If clip Is Nothing Then Clipboard.Clear() Else Clipboard.SetText(clip)
         Dim form As New frmMain With {.WindowState = FormWindowState.Normal}
         mainWindow = form

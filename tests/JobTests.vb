@@ -211,11 +211,8 @@ Public Class JobTests
         Dim tips = File.ReadAllLines(Beside("tips.txt"))
         SaveRegSetting(REG_ROOT, "LastTip", "0")
         SaveRegSetting(REG_ROOT, "ShowTips", "True")
-        iLastTipShownDate = 0
-        Clipboard.SetText("Jane Doe")
         Using answers As New Answerer("Close")
-            mainWindow = New frmMain With {.WindowState = FormWindowState.Normal}
-            mainWindow.Show()
+            OpenMain("Jane Doe", tipDue:=True)
             Assert.Contains("|Tip of the day number 1 of " & tips.Length & "|", answers.All)
             Assert.Contains(tips(0), answers.All)
         End Using
@@ -241,11 +238,9 @@ Public Class JobTests
     <Fact>
     Public Sub AMissingTipsFileIsReportedAndTheWindowStillOpens()
         File.Move(Beside("tips.txt"), Beside("tips.moved"))
-        iLastTipShownDate = 0
         Try
             Using answers As New Answerer
-                Dim form As New frmMain With {.WindowState = FormWindowState.Normal}
-                form.Show()
+                Dim form = OpenMain("Jane Doe", tipDue:=True)
                 Assert.Contains("Could not open the tips file.", answers.All)
                 Assert.True(form.Visible)
                 form.Close()
