@@ -3,6 +3,9 @@ Option Explicit On
 
 <Serializable()> Partial Public Class frmLoader
 
+    ' Held for the life of the program, so the mutex is not collected and released early.
+    Private newMutex As System.Threading.Mutex
+
     Public Sub New()
         MyBase.New()
 
@@ -38,9 +41,9 @@ Option Explicit On
     Private Sub frmLoader_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
-            ' Only text before the first space is taken as the path; upper-casing lets the
-            ' extension tests match any case.
-            Dim sFullPathToFile As String = Command().Split(New Char() {CChar(" ")})(0).ToUpper
+            ' The first argument is the path, spaces and all; upper-casing lets the extension
+            ' tests match any case.
+            Dim sFullPathToFile As String = If(My.Application.CommandLineArgs.FirstOrDefault, "").ToUpper
             If IO.File.Exists(sFullPathToFile) Then
                 Dim sData() As String
                 Dim oFile As IO.StreamReader = IO.File.OpenText(sFullPathToFile)
@@ -75,8 +78,8 @@ Option Explicit On
                 ElseIf sFullPathToFile.EndsWith(".VCF") Then
                     vCardObj = ConvertFileVCardToMemoryVCard(sData)
                 End If
-                ' The output path swaps .TXT for .CBI wherever it appears in the path.
-                modMain.ConvertVCardToCSV(vCardObj, sFullPathToFile.Replace(".TXT", ".CBI"))
+                ' The output path swaps the file's extension for .CBI, so the input is kept.
+                modMain.ConvertVCardToCSV(vCardObj, IO.Path.ChangeExtension(sFullPathToFile, ".CBI"))
 
                 ' The icon is disposed before End so it does not linger in the tray.
                 Me.Close()
@@ -85,14 +88,14 @@ Option Explicit On
             End If
 
         Catch exx As Exception
-            'not necessary to report - merely means assistant didn't launch builder
+            LogError("Converting the file argument", exx)
         End Try
 
 
         Try
             modMain.bMutexCreated = False
             ' createdNew comes back False when another process already holds this name.
-            Dim newMutex As New System.Threading.Mutex(True, "COREBIZCARD", modMain.bMutexCreated)
+            newMutex = New System.Threading.Mutex(True, "COREBIZCARD", modMain.bMutexCreated)
 
             If Not modMain.bMutexCreated Then
                 MsgBox("The GarveTra is already running!" & vbCrLf & vbCrLf & "Please double-click the icon in your system tray", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
@@ -199,6 +202,7 @@ Option Explicit On
             .TopMost = TopMost
             .ShowDialog()
             .Close()
+            .Dispose()
         End With
 
         ' Clearing the reference lets the next click build a fresh wizard and re-enables the menu

@@ -199,7 +199,9 @@ Imports System.Runtime.InteropServices
     End Sub
 
     Private Sub frmMain_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' Just make sure Paste button is enabled if we are the active window
+        ' Just make sure Paste button is enabled if we are the active window, from the clipboard as
+        ' it is now
+        idataClipboard = If(Clipboard.GetDataObject, New DataObject)
         cmdPaste.Enabled = idataClipboard.GetDataPresent(DataFormats.UnicodeText)
     End Sub
 
@@ -218,6 +220,7 @@ Imports System.Runtime.InteropServices
         e.Graphics.FillRectangle(bg, bRect)
 
         bRect = New Rectangle
+        bg.Dispose()
         bg = Nothing
     End Sub
 
@@ -412,8 +415,9 @@ Imports System.Runtime.InteropServices
 
     ''' <summary>
     ''' UpdateVcard runs first so that swaps and menu copies shown in the labels reach the file. The
-    ''' temp file is opened through the shell, so the program registered for .vcf handles it. Any
-    ''' exception, including one from WaitForInputIdle, skips both the flag reset and the close.
+    ''' temp file is opened through the shell, so the program registered for .vcf handles it. A
+    ''' program already running may take the file without a new process, which is not waited for.
+    ''' Any exception skips both the flag reset and the close.
     ''' </summary>
     Private Sub OpenVCard()
         Dim vcardPath As String = Nothing
@@ -430,8 +434,7 @@ Imports System.Runtime.InteropServices
                     .UseShellExecute = True
                 End With
                 .EnableRaisingEvents = True
-                .Start()
-                .WaitForInputIdle()
+                If .Start() Then .WaitForInputIdle()
                 ' It's all been saved
                 bDataHasChanged = False
             End With
@@ -762,9 +765,10 @@ Imports System.Runtime.InteropServices
 
             ' lineNum is the zero-based line holding the start of the selection. The length check
             ' keeps it inside Lines, whose count can be one short when the caret sits after the
-            ' final line break.
+            ' final line break. With no line there, no copy text is left over from before.
+            sCopyText = ""
             If (onect.Text <> vbNullString) AndAlso (lineNum < onect.Lines.Length _
-                   And Not onect.Lines(lineNum) = vbNullString) Then
+                   AndAlso Not onect.Lines(lineNum) = vbNullString) Then
                 sCopyText = onect.Lines(lineNum)
                 enableMenu = True
             End If
@@ -981,6 +985,7 @@ Imports System.Runtime.InteropServices
         ' Go on about yourself and make me wait
         AboutWindow.ShowDialog()
         AboutWindow.Close()
+        AboutWindow.Dispose()
     End Sub
 
     Private Sub ShowOptions()
@@ -992,6 +997,7 @@ Imports System.Runtime.InteropServices
             .TopMost = Me.TopMost
             .ShowDialog()
             .Close()
+            .Dispose()
         End With
 
         oWin = Nothing

@@ -82,6 +82,7 @@ Private Sub frmOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.F
 
         'Fill the rectangle with the LinearGradientBrush.
         e.Graphics.FillRectangle(lbBrush, formRectangle)
+        lbBrush.Dispose()
 
     End Sub
 
@@ -220,7 +221,9 @@ Private Sub frmOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.F
     End Sub
 
     ''' <summary>
-    ''' Nothing reaches the registry before a save, so cancelling needs no registry write.
+    ''' Nothing reaches the registry before a save, so cancelling needs no registry write. The three
+    ''' options that act on the main window at once are put back through their check boxes, whose
+    ''' handlers apply them again.
     ''' </summary>
     Private Sub RestoreVariables()
         'restores variables with original value
@@ -233,6 +236,9 @@ Private Sub frmOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.F
         bConfirmAddress = b1ConfirmAddress
         bConfirmSave = b1ConfirmSave
         bShowTips = b1ShowTips
+        chkOnTop.Checked = b1OnTop
+        chkRight2Left.Checked = b1RightToLeft
+        chkSplitAt2Spaces.Checked = b1SplitNamesAtSecondSpace
     End Sub
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         RestoreVariables()

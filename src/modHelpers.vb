@@ -137,7 +137,8 @@ Module modHelpers
                         Loop Until Char.IsWhiteSpace(sChar) Or iChar = lLength
                     End If
                 ElseIf sLine.ToUpper.IndexOf("WWW.") > -1 Then
-                    If lLength > 4 Then
+                    ' Only when something follows the "www.", as for "http://" above.
+                    If sLine.ToUpper.IndexOf("WWW.") + 4 < lLength Then
                         iChar = sLine.ToUpper.IndexOf("WWW.")
                         sReturn = "http://www."
                         iChar += 4
@@ -154,7 +155,8 @@ Module modHelpers
         End Try
 
         If Not sReturn = Nothing Then
-            Return sReturn
+            ' The loops above keep the white space that ends the address; it is dropped here.
+            Return sReturn.TrimEnd
         Else
             Return Nothing
         End If
@@ -313,36 +315,35 @@ Module modHelpers
                                 If sVCard.WorkPhone = Nothing Or sVCard.WorkPhoneGuessed Then
                                     sVCard.WorkPhone = sNumber
                                     sVCard.WorkPhoneGuessed = False
-                                    ' =0D=0A is quoted-printable for CR LF, used as the break
-                                    ' between note entries. The guessed number that a labelled one
-                                    ' replaces is kept in Notes.
-                                    sVCard.Notes += sVCard.WorkPhoneGuessValue & "=0D=0A"
+                                    ' Note entries end in a line break. The guessed number that a
+                                    ' labelled one replaces, if any, is kept in Notes.
+                                    If sVCard.WorkPhoneGuessValue <> Nothing Then sVCard.Notes += sVCard.WorkPhoneGuessValue & vbCrLf
                                 Else
-                                    sVCard.Notes += sLine & "=0D=0A"
+                                    sVCard.Notes += sLine & vbCrLf
                                 End If
                             Case LineTypes.Pager
                                 If sVCard.Pager = Nothing Then
                                     sVCard.Pager = sNumber
                                 Else
-                                    sVCard.Notes += sLine & "=0D=0A"
+                                    sVCard.Notes += sLine & vbCrLf
                                 End If
                             Case LineTypes.MobilePhone
                                 If sVCard.MobilePhone = Nothing Then
                                     sVCard.MobilePhone = sNumber
                                 Else
-                                    sVCard.Notes += sLine & "=0D=0A"
+                                    sVCard.Notes += sLine & vbCrLf
                                 End If
                             Case LineTypes.Fax
                                 If sVCard.Fax = Nothing Then
                                     sVCard.Fax = sNumber
                                 Else
-                                    sVCard.Notes += sLine & "=0D=0A"
+                                    sVCard.Notes += sLine & vbCrLf
                                 End If
                             Case LineTypes.HomePhone
                                 If sVCard.HomePhone = Nothing Then
                                     sVCard.HomePhone = sNumber
                                 Else
-                                    sVCard.Notes += sLine & "=0D=0A"
+                                    sVCard.Notes += sLine & vbCrLf
                                 End If
                         End Select
                     Else
@@ -359,7 +360,7 @@ Module modHelpers
                                 If sVCard.MobilePhone = Nothing Then
                                     sVCard.MobilePhone = sNumber
                                 Else
-                                    sVCard.Notes += sLine & "=0D=0A"
+                                    sVCard.Notes += sLine & vbCrLf
                                 End If
                             End If
                         End If
@@ -655,10 +656,10 @@ Module modHelpers
             i = sText.IndexOfAny("(+0123456789".ToCharArray)
 
             If Not i = -1 Then
-                ' A "word:" anywhere in the text wins and keeps its own case. Only the fallback,
-                ' the text before the first "(", "+" or digit, is upper-cased. For example, "Mob
-                ' 07700 900123" gives "MOB".
-                sPrefix = reg.Match(sText).Value
+                ' A "word:" anywhere in the text wins; otherwise the text before the first "(",
+                ' "+" or digit is taken. Either is upper-cased, as the lists are. For example,
+                ' "Mob 07700 900123" gives "MOB" and "Tel: 020" gives "TEL".
+                sPrefix = UCase(reg.Match(sText).Value)
                 If sPrefix = Nothing Then
                     sPrefix = UCase(Trim(Left(sText, i)))
                 End If
@@ -666,8 +667,6 @@ Module modHelpers
                     sPrefix = Left(sPrefix, (sPrefix.Length - 1))
                 End If
                 For Each sChecker In sPrefixStrings
-                    ' Only upper-case list entries can compare equal to an upper-cased prefix, so
-                    ' a colon prefix such as "Tel" is never found as existing.
                     If UCase(sChecker) = sPrefix Then
                         boolDoesExist = True
                     End If
@@ -700,31 +699,30 @@ Module modHelpers
                 If MsgBox("Do you want to add " & sPrefix & " to your list of prefixes for " & sUIText & "?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
 
                     'Add to current set in RAM
-                    ReDim Preserve sPrefixStrings(sPrefixStrings.Length + 1)
-                    ' The ReDim above sets the upper bound to Length + 1, which grows the array by
-                    ' two. For example, 3 entries become 5 slots, the prefix lands at index 4, and
-                    ' index 3 stays Nothing.
+                    ReDim Preserve sPrefixStrings(sPrefixStrings.Length)
+                    ' The ReDim above sets the upper bound to the old Length, which grows the array
+                    ' by one. For example, 3 entries become 4 slots and the prefix lands at index 3.
                     sPrefixStrings(sPrefixStrings.Length - 1) = sPrefix
 
                     'Add to Registry
 
                     Select Case iLineType
                         Case 4
-                            ' sPrefixStrings.Length is the new length here, which is 5 in the
-                            ' example above.
-                            SaveSearchString("Software\Welnefen\SigReader", "WorkPhoneSearchStrings", sPrefixStrings.Length, sPrefix)
+                            ' The registry numbers its entries from 1, so the new entry, the
+                            ' 4th in the example above, is value "4": iCount is Length + 1.
+                            SaveSearchString("Software\Welnefen\SigReader", "WorkPhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
                         Case 5
-                            SaveSearchString("Software\Welnefen\SigReader", "PagerSearchStrings", sPrefixStrings.Length, sPrefix)
+                            SaveSearchString("Software\Welnefen\SigReader", "PagerSearchStrings", sPrefixStrings.Length + 1, sPrefix)
                         Case 6
-                            SaveSearchString("Software\Welnefen\SigReader", "MobilePhoneSearchStrings", sPrefixStrings.Length, sPrefix)
+                            SaveSearchString("Software\Welnefen\SigReader", "MobilePhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
                         Case 8
-                            SaveSearchString("Software\Welnefen\SigReader", "HomePhoneSearchStrings", sPrefixStrings.Length, sPrefix)
+                            SaveSearchString("Software\Welnefen\SigReader", "HomePhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
                         Case 7
-                            SaveSearchString("Software\Welnefen\SigReader", "FaxPhoneSearchStrings", sPrefixStrings.Length, sPrefix)
+                            SaveSearchString("Software\Welnefen\SigReader", "FaxPhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
                         Case 10
-                            SaveSearchString("Software\Welnefen\SigReader", "EmailSearchStrings", sPrefixStrings.Length, sPrefix)
+                            SaveSearchString("Software\Welnefen\SigReader", "EmailSearchStrings", sPrefixStrings.Length + 1, sPrefix)
                         Case 11
-                            SaveSearchString("Software\Welnefen\SigReader", "WebSearchStrings", sPrefixStrings.Length, sPrefix)
+                            SaveSearchString("Software\Welnefen\SigReader", "WebSearchStrings", sPrefixStrings.Length + 1, sPrefix)
                     End Select
                 End If
             End If
@@ -816,9 +814,8 @@ Module modHelpers
 
         Try
             regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-            ' DeleteValue throws when the value is absent. The empty Catch makes removal have no
-            ' effect in that case.
-            regKey.DeleteValue(Windows.Forms.Application.ProductName)
+            ' An absent value is no error, so the key is still closed.
+            regKey.DeleteValue(Windows.Forms.Application.ProductName, False)
             regKey.Close()
         Catch
 

@@ -85,10 +85,11 @@
                 End If
 
                 If Not e Is Nothing Then
-                    ' A line that contains any e-mail or web marker is dropped here, before the
-                    ' main loop, so it can never be guessed as a title, company or address.
+                    ' A line that contains an e-mail or web marker but no such address is dropped
+                    ' here, before the main loop, so it can never be guessed as a title, company or
+                    ' address. A line with the address is left for the main loop to read.
                     For Each S In sEmailStrings
-                        If Trim$(e).IndexOf(S) > -1 Then
+                        If Trim$(e).IndexOf(S) > -1 AndAlso ExtractEmail(e) = Nothing Then
                             e = Nothing
                             sLines(X) = Nothing
                             Exit For
@@ -98,7 +99,7 @@
 
                 If Not e Is Nothing Then
                     For Each S In sWebStrings
-                        If Trim$(e).IndexOf(S) > -1 Then
+                        If Trim$(e).IndexOf(S) > -1 AndAlso ExtractURL(e) = Nothing Then
                             e = Nothing
                             sLines(X) = Nothing
                             Exit For
@@ -375,15 +376,15 @@
         Try
             For Each card In sLines
                 Try
-                    ' The tag is the text before the first ";", or before the first ":" when there
-                    ' is no ";". For example, "TEL;WORK;VOICE:555" gives TEL. A line with neither
-                    ' character ends the outer Try, and no later lines are read.
-                    Tagtype = card.Substring(0, card.IndexOf(";")).ToUpper
+                    ' The tag is the text before the first ";" or ":", whichever comes first. For
+                    ' example, "TEL;WORK;VOICE:555" gives TEL and "ORG:A;B" gives ORG. A line with
+                    ' neither character ends the outer Try, and no later lines are read.
+                    Tagtype = card.Substring(0, card.IndexOfAny(New Char() {";"c, ":"c})).ToUpper
                 Catch
                     Tagtype = card.Substring(0, card.IndexOf(":")).ToUpper
                 End Try
 
-                ' The value is everything after the last colon in the line.
+                ' The value is everything after the first colon in the line.
                 data = GetDataFromVCardLine(card)
                 With ConvertFileVCardToMemoryVCard
                     Select Case Tagtype
@@ -413,7 +414,7 @@
     Private Function GetDataFromVCardLine(ByVal Line As String) As String
         GetDataFromVCardLine = Nothing
         Try
-            GetDataFromVCardLine = Line.Substring(Line.LastIndexOf(":") + 1)
+            GetDataFromVCardLine = Line.Substring(Line.IndexOf(":") + 1)
         Catch ex As Exception
         End Try
     End Function

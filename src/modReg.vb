@@ -193,6 +193,7 @@ Module modReg
             sReturn = oRegRoot.GetValue(sRegValue)
             If sReturn Is Nothing Then
                 'value doesn't exist, write default value and retry
+                oRegRoot.Close()
                 SaveRegSetting(sRegRoot, sRegValue, sDefault)
                 oRegRoot = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sRegRoot)
                 sReturn = oRegRoot.GetValue(sRegValue, sDefault)
@@ -220,13 +221,13 @@ Module modReg
 
             If oRegRoot Is Nothing Then
                 'root doesn't exist, so create it & open with write perms
-                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sRegRoot)
+                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sRegRoot).Close()
                 oRegRoot = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sRegRoot, True)
                 oRegRoot.Flush()
             End If
         Catch
             'root doesn't exist, so create it & open with write perms
-            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sRegRoot)
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sRegRoot).Close()
             oRegRoot = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sRegRoot, True)
         End Try
 
@@ -250,13 +251,13 @@ Module modReg
 
             If oRegRoot Is Nothing Then
                 'root doesn't exist, so create it & open with write perms
-                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sRegRoot + "\" + sRegValue)
+                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sRegRoot + "\" + sRegValue).Close()
                 oRegRoot = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sRegRoot + "\" + sRegValue, True)
                 oRegRoot.Flush()
             End If
         Catch
             'root doesn't exist, so create it & open with write perms
-            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sRegRoot + "\" + sRegValue)
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sRegRoot + "\" + sRegValue).Close()
             oRegRoot = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sRegRoot + "\" + sRegValue, True)
         End Try
 

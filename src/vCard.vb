@@ -45,12 +45,11 @@ Public Class vCard
         End Function
 
         Public Sub Remove(ByVal Index As Integer)
-            ' ArrayList.Remove drops the first equal string, so with duplicate parts the earlier
-            ' copy goes, not necessarily the one at Index.
+            ' The part at Index goes, even when an equal part stands before it.
             Dim oItem As String = InnerList(Index)
 
             If Not oItem Is Nothing Then
-                MyBase.InnerList.Remove(oItem)
+                MyBase.InnerList.RemoveAt(Index)
             End If
         End Sub
 
@@ -106,14 +105,22 @@ Public Class vCard
         vCardString &= "TEL;WORK;FAX:" & Fax & Environment.NewLine
         vCardString &= "TEL;CELL;VOICE:" & MobilePhone & Environment.NewLine
 
-        vCardString &= "ADR;WORK;ENCODING=QUOTED-PRINTABLE:" & AddressLines.ToString & Environment.NewLine
+        vCardString &= "ADR;WORK;ENCODING=QUOTED-PRINTABLE:" & QuotedPrintable(AddressLines.ToString) & Environment.NewLine
         vCardString &= "EMAIL;PREF;INTERNET:" & Email & Environment.NewLine
         vCardString &= "URL;WORK:" & URL & Environment.NewLine
-        vCardString &= "NOTE;ENCODING=QUOTED-PRINTABLE:" & Notes & Environment.NewLine
+        vCardString &= "NOTE;ENCODING=QUOTED-PRINTABLE:" & QuotedPrintable(Notes) & Environment.NewLine
         vCardString &= "REV:" & LastModified.ToUniversalTime.ToString("yyyyMMdd\THHmmss\Z") & Environment.NewLine
         vCardString &= "END:VCARD" & Environment.NewLine
 
         Return vCardString
+    End Function
+
+    ''' <summary>
+    ''' Encodes the text of a property declared quoted-printable: "=" and the line breaks become
+    ''' "=3D", "=0D" and "=0A", so a break no longer ends the property.
+    ''' </summary>
+    Private Shared Function QuotedPrintable(ByVal Text As String) As String
+        Return Text.Replace("=", "=3D").Replace(vbCr, "=0D").Replace(vbLf, "=0A")
     End Function
 
 End Class

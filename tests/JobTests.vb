@@ -149,7 +149,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub ContextMenuCopiesTheCaretLineIntoAFieldAndLearnsItsPrefix()
-        Dim form = OpenMain("Jane Doe" & vbLf & "Acme Ltd" & vbLf & "Handy 07700 900123")
+        Dim form = OpenMain("Jane Doe" & vbLf & "Acme Ltd" & vbLf & "Handy: 07700 900123" & vbLf & "Natel 07700 900124")
         Dim box = form.txtPasteIn
         box.SelectionStart = box.GetFirstCharIndexFromLine(1)
         Raise(form, "ContextMenu2_Popup", EventArgs.Empty)
@@ -163,9 +163,23 @@ Public Class JobTests
             form.mnuCopyMobile.PerformClick()
             Assert.Contains("add HANDY to your list of prefixes for mobile numbers", answers.All)
         End Using
-        Assert.Equal("Handy 07700 900123", form.txtMobile.Text)
-        Assert.Contains("HANDY", sPhoneMobileStrings)
-        Assert.Contains("HANDY", GetAllRegSettings(REG_ROOT, REG_KEY_MOBILE))
+        Assert.Equal("Handy: 07700 900123", form.txtMobile.Text)
+
+        ' A second prefix lands right after the first, in memory and in the registry alike.
+        box.SelectionStart = box.GetFirstCharIndexFromLine(3)
+        Raise(form, "ContextMenu2_Popup", EventArgs.Empty)
+        Using answers As New Answerer("Yes")
+            form.mnuCopyMobile.PerformClick()
+            Assert.Contains("add NATEL to your list", answers.All)
+        End Using
+        Assert.Equal({"HANDY", "NATEL"}, sPhoneMobileStrings.Skip(sPhoneMobileStrings.Length - 2))
+        Assert.Equal(sPhoneMobileStrings, GetAllRegSettings(REG_ROOT, REG_KEY_MOBILE))
+
+        ' After the last line break there is no line to copy, and nothing is left over from before.
+        box.SelectionStart = box.TextLength
+        Raise(form, "ContextMenu2_Popup", EventArgs.Empty)
+        Assert.False(form.mnuCopyTitle.Enabled)
+        Assert.False(form.mnuCopyMobile.Enabled)
         form.Close()
     End Sub
 
@@ -188,11 +202,14 @@ Public Class JobTests
         Using options As New frmOptions
             options.Show()
             options.chkSplitAt2Spaces.Checked = False
+            options.chkOnTop.Checked = False
             options.chkLoadWithWindows.Checked = False
             Raise(options, "frmOptions_KeyPress", New KeyPressEventArgs(Chr(27)))
         End Using
         Assert.True(bSplitNamesAtSecondSpace)
         Assert.True(bLoadWithWindows)
+        Assert.True(form.TopMost)
+        Assert.Equal("Mary Ann", form.txtFirst.Text)
 
         Using options As New frmOptions
             options.Show()
@@ -318,19 +335,21 @@ Public Class JobTests
     <Fact>
     Public Sub CommandLineWritesTheDirectoryCsvAndEnds()
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString)).FullName
-        File.WriteAllText(Path.Combine(folder, "SIG.TXT"), Sig.Replace(vbLf, vbCrLf))
-        File.WriteAllText(Path.Combine(folder, "CARD.VCF"), New vCard With {.FullName = "John Smith", .Company = "Widgets Inc"}.ToString)
-        For Each name In {"SIG.TXT", "CARD.VCF"}
+        File.WriteAllText(Path.Combine(folder, "MY SIG.TXT"), Sig.Replace(vbLf, vbCrLf))
+        Dim card = New vCard With {.FullName = "John Smith", .Company = "Widgets Inc"}.ToString
+        File.WriteAllText(Path.Combine(folder, "CARD.VCF"), card)
+        For Each name In {"""MY SIG.TXT""", "CARD.VCF"}
             Dim run As New ProcessStartInfo("mono", """" & Beside("GarveTra.exe") & """ " & name) With {.WorkingDirectory = folder, .UseShellExecute = False}
             Using program = Process.Start(run)
                 Assert.True(program.WaitForExit(60000))
                 Assert.Equal(0, program.ExitCode)
             End Using
         Next
-        Dim rows = File.ReadAllLines(Path.Combine(folder, "SIG.CBI"))
+        Dim rows = File.ReadAllLines(Path.Combine(folder, "MY SIG.CBI"))
         Assert.StartsWith("DN,objectClass,cn,", rows(0))
         Assert.Contains(",Doe,jane.doe@acme.example,Jane,+44 20 7946 0000,07700 900123,2079460000;7700900123,Acme Ltd,", rows(1))
-        Assert.Contains(",Smith,,John,,,;,Widgets Inc,", File.ReadAllLines(Path.Combine(folder, "CARD.VCF"))(1))
+        Assert.Contains(",Smith,,John,,,;,Widgets Inc,", File.ReadAllLines(Path.Combine(folder, "CARD.CBI"))(1))
+        Assert.Equal(card, File.ReadAllText(Path.Combine(folder, "CARD.VCF")))
         Directory.Delete(folder, True)
     End Sub
 
@@ -378,6 +397,8 @@ Public Class JobTests
         Assert.Equal("", form.txtPasteIn.Text)
         Assert.False(form.cmdPaste.Enabled)
         Clipboard.SetText("Jane Doe")
+        Raise(form, "frmMain_Activated", EventArgs.Empty)
+        Assert.True(form.cmdPaste.Enabled)
         form.PasteData()
         Assert.Equal("Jane Doe", form.lblName.Text)
         Assert.True(form.cmdPaste.Enabled)

@@ -40,7 +40,7 @@ Public Class RuleTests
         Assert.Equal("01234 567890", card.WorkPhone)
         Assert.True(card.WorkPhoneGuessed)
         Assert.Equal("07700 900123", card.MobilePhone)
-        Assert.Equal("0800 123 4567=0D=0A", card.Notes)
+        Assert.Equal("0800 123 4567" & vbCrLf, card.Notes)
     End Sub
 
     <Fact>
@@ -48,7 +48,7 @@ Public Class RuleTests
         Dim card = Numbers("01234 567890", "Tel 020 7946 0000", "Office 020 7946 0009")
         Assert.Equal("020 7946 0000", card.WorkPhone)
         Assert.False(card.WorkPhoneGuessed)
-        Assert.Equal("01234 567890=0D=0AOffice 020 7946 0009=0D=0A", card.Notes)
+        Assert.Equal("01234 567890" & vbCrLf & "Office 020 7946 0009" & vbCrLf, card.Notes)
     End Sub
 
     <Fact>
@@ -90,10 +90,11 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub FillersAndLinesWithEmailOrWebWordsAreDropped()
-        Dim card = ParseSignature({"jane doe", "-----", "EMAIL jane@acme.example", "WEB acme.example", "Acme Ltd", "Leeds"}, Guess.NoGuess)
+    Public Sub FillersAndEmailOrWebWordsWithoutAnAddressAreDropped()
+        Dim card = ParseSignature({"jane doe", "-----", "EMAIL jane@acme.example", "WEB www.acme.example", "WEB acme.example", "Acme Ltd", "Leeds"}, Guess.NoGuess)
         Assert.Equal("Jane Doe", card.FullName)
-        Assert.Equal("", card.Email)
+        Assert.Equal("jane@acme.example", card.Email)
+        Assert.Equal("http://www.acme.example", card.URL)
         Assert.Equal("Acme Ltd", card.Company)
         Assert.Equal("Leeds" & Environment.NewLine, card.Address)
     End Sub
@@ -108,7 +109,7 @@ Public Class RuleTests
 
     <Fact>
     Public Sub WebAddressesAreFoundFromHttpOrWww()
-        Assert.Equal("http://acme.example/team ", ExtractURL("See http://acme.example/team for more"))
+        Assert.Equal("http://acme.example/team", ExtractURL("See http://acme.example/team for more"))
         Assert.Equal("http://www.acme.example", ExtractURL("Web: WWW.acme.example"))
         Assert.Null(ExtractURL("acme.example"))
     End Sub
@@ -133,11 +134,13 @@ Public Class RuleTests
             .WorkPhone = "020 7946 0000", .Email = "jane@acme.example", .LastModified = New Date(2026, 1, 2, 3, 4, 5, DateTimeKind.Utc)}
         card.AddressLines.Add("1 High Street, London")
         card.AddressLines.Add("UK")
+        card.Notes = "Tel=020 7946 0001" & vbCrLf
         Dim lines = card.ToString.Split({Environment.NewLine}, StringSplitOptions.None)
         Assert.Equal("BEGIN:VCARD", lines(0))
         Assert.Contains("N:Doe;Jane", lines)
         Assert.Contains("TEL;WORK;VOICE:020 7946 0000", lines)
         Assert.Contains("ADR;WORK;ENCODING=QUOTED-PRINTABLE:;;;;1 High Street; London;UK", lines)
+        Assert.Contains("NOTE;ENCODING=QUOTED-PRINTABLE:Tel=3D020 7946 0001=0D=0A", lines)
         Assert.Contains("REV:20260102T030405Z", lines)
         Assert.Equal("END:VCARD", lines(lines.Length - 2))
 
@@ -160,16 +163,16 @@ Public Class RuleTests
 
     <Fact>
     Public Sub AVCardFileIsReadTagByTagUntilALineWithoutATag()
-        Dim card = ConvertFileVCardToMemoryVCard({"BEGIN:VCARD", "FN:John Smith", "ORG:Widgets Inc", "TEL;WORK;VOICE:0123 456789",
+        Dim card = ConvertFileVCardToMemoryVCard({"BEGIN:VCARD", "FN:John Smith", "ORG:Widgets Inc;Sales", "TEL;WORK;VOICE:0123 456789",
             "TEL;CELL;VOICE:07700 111222", "TEL;WORK;FAX:0123 456780", "email;pref;internet:john@widgets.example", "URL;WORK:http://widgets.example",
             "not a tag", "TITLE:Boss", "FN:Someone Else"})
         Assert.Equal("John Smith", card.FullName)
-        Assert.Equal("Widgets Inc", card.Company)
+        Assert.Equal("Widgets Inc;Sales", card.Company)
         Assert.Equal("0123 456789", card.WorkPhone)
         Assert.Equal("07700 111222", card.MobilePhone)
         Assert.Equal("", card.Fax)
         Assert.Equal("john@widgets.example", card.Email)
-        Assert.Equal("//widgets.example", card.URL)
+        Assert.Equal("http://widgets.example", card.URL)
     End Sub
 
     <Fact>
