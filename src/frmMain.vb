@@ -849,41 +849,41 @@ Imports System.Runtime.InteropServices
 
     Private Sub mnuCopyTelephone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopyTelephone.Click
         ' Add the copied phone prefix to the array
-        AddNewPrefix(sCopyText, sPhoneWorkStrings, 4)
+        AddNewPrefix(sCopyText, sPhoneWorkStrings, LineTypes.WorkPhone)
         txtPhone.Text = sCopyText
     End Sub
 
     Private Sub mnuCopyPager_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopyPager.Click
         ' Add the copied phone prefix to the array
-        AddNewPrefix(sCopyText, sPagerStrings, 5)
+        AddNewPrefix(sCopyText, sPagerStrings, LineTypes.Pager)
         txtPager.Text = sCopyText
     End Sub
 
     Private Sub mnuCopyMobile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopyMobile.Click
         ' Add the copied phone prefix to the array
-        AddNewPrefix(sCopyText, sPhoneMobileStrings, 6)
+        AddNewPrefix(sCopyText, sPhoneMobileStrings, LineTypes.MobilePhone)
         txtMobile.Text = sCopyText
     End Sub
 
     Private Sub mnuCopyFax_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopyFax.Click
         ' Add the copied phone prefix to the array
-        AddNewPrefix(sCopyText, sPhoneFaxStrings, 7)
+        AddNewPrefix(sCopyText, sPhoneFaxStrings, LineTypes.Fax)
         txtFax.Text = sCopyText
     End Sub
 
     Private Sub mnuCopyHome_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopyHome.Click
         ' Add the copied phone prefix to the array
-        AddNewPrefix(sCopyText, sPhoneHomeStrings, 8)
+        AddNewPrefix(sCopyText, sPhoneHomeStrings, LineTypes.HomePhone)
         txtHome.Text = sCopyText
     End Sub
 
     Private Sub mnuCopyEmail_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopyEmail.Click
-        AddNewPrefix(sCopyText, sEmailStrings, 10)
+        AddNewPrefix(sCopyText, sEmailStrings, LineTypes.Email)
         txtEmail.Text = sCopyText
     End Sub
 
     Private Sub mnuCopyWeb_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopyWeb.Click
-        AddNewPrefix(sCopyText, sWebStrings, 11)
+        AddNewPrefix(sCopyText, sWebStrings, LineTypes.Web)
         txtWeb.Text = sCopyText
     End Sub
 

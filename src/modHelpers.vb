@@ -676,23 +676,23 @@ Module modHelpers
             ' answer is No, nothing changes.
             If sPrefix <> Nothing And boolDoesExist = False Then
 
-                ' These numbers must stay in step with the Select that saves to the registry. Any
+                ' These line types must stay in step with the Select that saves to the registry. Any
                 ' other value leaves sUIText as Nothing and saves nothing to the registry, though
                 ' an accepted prefix is still added in memory.
                 Select Case iLineType
-                    Case 4
+                    Case LineTypes.WorkPhone
                         sUIText = "desk phone numbers"
-                    Case 5
+                    Case LineTypes.Pager
                         sUIText = "pager numbers"
-                    Case 6
+                    Case LineTypes.MobilePhone
                         sUIText = "mobile numbers"
-                    Case 8
+                    Case LineTypes.HomePhone
                         sUIText = "home phone numbers"
-                    Case 7
+                    Case LineTypes.Fax
                         sUIText = "fax numbers"
-                    Case 10
+                    Case LineTypes.Email
                         sUIText = "emails"
-                    Case 11
+                    Case LineTypes.Web
                         sUIText = "web addresses"
                 End Select
 
@@ -707,21 +707,21 @@ Module modHelpers
                     'Add to Registry
 
                     Select Case iLineType
-                        Case 4
+                        Case LineTypes.WorkPhone
                             ' The registry numbers its entries from 1, so the new entry, the
                             ' 4th in the example above, is value "4": iCount is Length + 1.
                             SaveSearchString("Software\Welnefen\SigReader", "WorkPhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
-                        Case 5
+                        Case LineTypes.Pager
                             SaveSearchString("Software\Welnefen\SigReader", "PagerSearchStrings", sPrefixStrings.Length + 1, sPrefix)
-                        Case 6
+                        Case LineTypes.MobilePhone
                             SaveSearchString("Software\Welnefen\SigReader", "MobilePhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
-                        Case 8
+                        Case LineTypes.HomePhone
                             SaveSearchString("Software\Welnefen\SigReader", "HomePhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
-                        Case 7
+                        Case LineTypes.Fax
                             SaveSearchString("Software\Welnefen\SigReader", "FaxPhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
-                        Case 10
+                        Case LineTypes.Email
                             SaveSearchString("Software\Welnefen\SigReader", "EmailSearchStrings", sPrefixStrings.Length + 1, sPrefix)
-                        Case 11
+                        Case LineTypes.Web
                             SaveSearchString("Software\Welnefen\SigReader", "WebSearchStrings", sPrefixStrings.Length + 1, sPrefix)
                     End Select
                 End If

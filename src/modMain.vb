@@ -13,19 +13,16 @@
         Name
         Title
         Company
-        Work
+        WorkPhone
         Pager
-        Mobile
+        MobilePhone
         Fax
-        Home
+        HomePhone
         Address
         Email
         Web
         First
         Last
-        WorkPhone = Work
-        MobilePhone = Mobile
-        HomePhone = Home
     End Enum
 
     Enum Guess
