@@ -75,8 +75,8 @@ Imports System.Runtime.InteropServices
 
         ' The current position is the fallback, so a first run without stored values keeps the
         ' designer position. A stored value must parse as an integer for CInt.
-        Top = CInt(GetRegSetting("Software\Welnefen\SigReader", "Top", Me.Top.ToString))
-        Left = CInt(GetRegSetting("Software\Welnefen\SigReader", "Left", Me.Left.ToString))
+        Top = CInt(GetRegSetting(REG_ROOT, "Top", Me.Top.ToString))
+        Left = CInt(GetRegSetting(REG_ROOT, "Left", Me.Left.ToString))
 
         ' Need to set this up here because the parsing and saving depend upon
         ' its existence
@@ -236,8 +236,8 @@ Imports System.Runtime.InteropServices
 
             ' Should not really break the unwritten rule and save win pos like this
             ' but if we want to always return to original position...
-            SaveRegSetting("Software\Welnefen\SigReader", "Top", Me.Top.ToString)
-            SaveRegSetting("Software\Welnefen\SigReader", "Left", Me.Left.ToString)
+            SaveRegSetting(REG_ROOT, "Top", Me.Top.ToString)
+            SaveRegSetting(REG_ROOT, "Left", Me.Left.ToString)
 
             mainWindow = Nothing
         Catch ex As Exception

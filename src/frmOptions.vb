@@ -163,16 +163,16 @@ Private Sub frmOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.F
     Private Sub SaveSettings()
         ' All values go under one key as text: Booleans as "True" or "False". The minimum phone
         ' length is not edited here but is written back with its current value.
-        SaveRegSetting("Software\Welnefen\SigReader", "MinPhoneNumLength", lMinPhone.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "2Spaces", bSplitNamesAtSecondSpace.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "RightToLeft", bRightToLeft.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "CloseWindow", bCloseWindow.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "KeepOnTop", bOnTop.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "LoadAtStart", bLoadWithWindows.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "AutoSave", bAutoSave.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "ConfirmAddresses", bConfirmAddress.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "ConfirmSave", bConfirmSave.ToString)
-        SaveRegSetting("Software\Welnefen\SigReader", "ShowTips", bShowTips.ToString)
+        SaveRegSetting(REG_ROOT, "MinPhoneNumLength", lMinPhone.ToString)
+        SaveRegSetting(REG_ROOT, "2Spaces", bSplitNamesAtSecondSpace.ToString)
+        SaveRegSetting(REG_ROOT, "RightToLeft", bRightToLeft.ToString)
+        SaveRegSetting(REG_ROOT, "CloseWindow", bCloseWindow.ToString)
+        SaveRegSetting(REG_ROOT, "KeepOnTop", bOnTop.ToString)
+        SaveRegSetting(REG_ROOT, "LoadAtStart", bLoadWithWindows.ToString)
+        SaveRegSetting(REG_ROOT, "AutoSave", bAutoSave.ToString)
+        SaveRegSetting(REG_ROOT, "ConfirmAddresses", bConfirmAddress.ToString)
+        SaveRegSetting(REG_ROOT, "ConfirmSave", bConfirmSave.ToString)
+        SaveRegSetting(REG_ROOT, "ShowTips", bShowTips.ToString)
 
         ' The startup entry is brought in line on every save, even if the option did not change.
         If bLoadWithWindows Then

@@ -14,7 +14,7 @@ Public Class frmTips
 
         'Get the string that specifies the last tip viewed
         'and increment it.
-        iTipNumber = CInt(modReg.GetRegSetting("Software\Welnefen\SigReader", "LastTip", "0"))
+        iTipNumber = CInt(modReg.GetRegSetting(REG_ROOT, "LastTip", "0"))
         iTipNumber += 1
 
         cmdNext.Enabled = False
@@ -151,12 +151,12 @@ Public Class frmTips
         If srTips IsNot Nothing Then srTips.Close()
         If fsTips IsNot Nothing Then fsTips.Close()
         ' The next load shows the tip after this one.
-        modReg.SaveRegSetting("Software\Welnefen\SigReader", "LastTip", iTipNumber.ToString)
+        modReg.SaveRegSetting(REG_ROOT, "LastTip", iTipNumber.ToString)
     End Sub
 
     Private Sub chkDontShow_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkDontShow.CheckedChanged
         ' Stored as "True" or "False", the opposite of the checkbox.
-        modReg.SaveRegSetting("Software\Welnefen\SigReader", "ShowTips", (Not chkDontShow.Checked).ToString)
+        modReg.SaveRegSetting(REG_ROOT, "ShowTips", (Not chkDontShow.Checked).ToString)
         modMain.bShowTips = Not chkDontShow.Checked
     End Sub
 

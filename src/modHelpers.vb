@@ -710,19 +710,19 @@ Module modHelpers
                         Case LineTypes.WorkPhone
                             ' The registry numbers its entries from 1, so the new entry, the
                             ' 4th in the example above, is value "4": iCount is Length + 1.
-                            SaveSearchString("Software\Welnefen\SigReader", "WorkPhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
+                            SaveSearchString(REG_ROOT, REG_KEY_WORKPHONE, sPrefixStrings.Length + 1, sPrefix)
                         Case LineTypes.Pager
-                            SaveSearchString("Software\Welnefen\SigReader", "PagerSearchStrings", sPrefixStrings.Length + 1, sPrefix)
+                            SaveSearchString(REG_ROOT, REG_KEY_PAGER, sPrefixStrings.Length + 1, sPrefix)
                         Case LineTypes.MobilePhone
-                            SaveSearchString("Software\Welnefen\SigReader", "MobilePhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
+                            SaveSearchString(REG_ROOT, REG_KEY_MOBILE, sPrefixStrings.Length + 1, sPrefix)
                         Case LineTypes.HomePhone
-                            SaveSearchString("Software\Welnefen\SigReader", "HomePhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
+                            SaveSearchString(REG_ROOT, REG_KEY_HOME, sPrefixStrings.Length + 1, sPrefix)
                         Case LineTypes.Fax
-                            SaveSearchString("Software\Welnefen\SigReader", "FaxPhoneSearchStrings", sPrefixStrings.Length + 1, sPrefix)
+                            SaveSearchString(REG_ROOT, REG_KEY_FAX, sPrefixStrings.Length + 1, sPrefix)
                         Case LineTypes.Email
-                            SaveSearchString("Software\Welnefen\SigReader", "EmailSearchStrings", sPrefixStrings.Length + 1, sPrefix)
+                            SaveSearchString(REG_ROOT, REG_KEY_EMAIL, sPrefixStrings.Length + 1, sPrefix)
                         Case LineTypes.Web
-                            SaveSearchString("Software\Welnefen\SigReader", "WebSearchStrings", sPrefixStrings.Length + 1, sPrefix)
+                            SaveSearchString(REG_ROOT, REG_KEY_WEB, sPrefixStrings.Length + 1, sPrefix)
                     End Select
                 End If
             End If
@@ -802,7 +802,7 @@ Module modHelpers
 
         ' This is not wrapped in Try, so registry errors reach the caller. The value is named
         ' after ProductName, which RemoveFromStartup relies on.
-        regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+        regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(REGKEY_STARTUP)
         regKey.SetValue(Windows.Forms.Application.ProductName, Windows.Forms.Application.ExecutablePath)
         regKey.Close()
 
@@ -813,7 +813,7 @@ Module modHelpers
         Dim regKey As Microsoft.Win32.RegistryKey
 
         Try
-            regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+            regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(REGKEY_STARTUP, True)
             ' An absent value is no error, so the key is still closed.
             regKey.DeleteValue(Windows.Forms.Application.ProductName, False)
             regKey.Close()
