@@ -52,7 +52,7 @@ Option Explicit On
                 ' The first pass only counts lines so the array is sized exactly; an empty file
                 ' gives an empty array.
                 While oFile.Peek >= 0
-                    Dim newData As String = oFile.ReadLine
+                    oFile.ReadLine()
                     intLines += 1
                 End While
                 oFile.Close()
@@ -152,7 +152,6 @@ Option Explicit On
     End Sub
 
     Private Sub Launch()
-        Dim idata As IDataObject = Clipboard.GetDataObject()
 
         Try
             If mainWindow Is Nothing Then

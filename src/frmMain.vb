@@ -247,10 +247,8 @@ Imports System.Runtime.InteropServices
 
     Private Sub frmMain_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ' Fix easy access to the swap button.
-        Dim e2 As System.EventArgs
         Dim pgb As PictureBox
 
-        e2 = New EventArgs
         pgb = picBoxSwap
 
         ' The hit test is inclusive on both edges. For the designer box at (303, 71) of size
@@ -259,11 +257,10 @@ Imports System.Runtime.InteropServices
         If e.X >= pgb.Location.X And e.X <= pgb.Location.X + pgb.Width _
         And e.Y >= pgb.Location.Y And e.Y <= pgb.Location.Y + pgb.Height Then
             'They clicked the button
-            picBoxSwap_Click(sender, e2)
+            picBoxSwap_Click(sender, EventArgs.Empty)
         End If
 
         pgb = Nothing
-        e2 = Nothing
     End Sub
 
     Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -545,7 +542,6 @@ Imports System.Runtime.InteropServices
     End Sub
 
     Public Sub PasteData()
-        Dim vcardPath As String = Nothing
 
         If bDebugMode Then DebugLogDetails(Nothing)
 
@@ -710,7 +706,6 @@ Imports System.Runtime.InteropServices
                         ' Nothing to parse
                     Case 1
                         ' If we have input manually.
-                        Dim s As String = txtPasteIn.Lines(0)
                         RefreshAllAndReparse()
                     Case Else
                         ' If pasted input.

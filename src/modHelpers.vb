@@ -4,7 +4,6 @@ Module modHelpers
         Dim heading As String = Nothing
         Dim arrHeadings(-1) As String
         Dim LineType As LineTypes
-        Dim counter As Integer
 
         Try
             If Not (Line = Nothing) Then
@@ -255,7 +254,7 @@ Module modHelpers
                         If iStartPtr < iLine Then
                             sChar = sLine.Substring(iStartPtr, 1)
                         End If
-                    Loop Until CStr(sChar) = "." Or CStr(sChar) = "+" Or CStr(sChar) = "(" Or Char.IsDigit(sChar) Or iStartPtr > iLine - 2
+                    Loop Until sChar = "."c Or sChar = "+"c Or sChar = "("c Or Char.IsDigit(sChar) Or iStartPtr > iLine - 2
                 End If
 
                 sToken = Trim(sToken)
@@ -398,7 +397,6 @@ Module modHelpers
         Return sItems
     End Function
     Function StripNonDigits(ByVal sString As String) As String
-        Dim Regex As New Text.RegularExpressions.Regex("[\D]")
         Dim sReturn As String = Nothing
 
         Try
@@ -410,7 +408,6 @@ Module modHelpers
         Return sReturn
     End Function
     Function StripDigits(ByVal sText As String) As String
-        Dim Regex As New Text.RegularExpressions.Regex("[\d]")
         Dim sReturn As String = Nothing
 
         Try
@@ -825,9 +822,7 @@ Module modHelpers
 
     End Sub
     Function CountChars(ByVal sString As String, ByVal sChar As Char) As Integer
-        Dim Regex As New System.Text.RegularExpressions.Regex(System.Text.RegularExpressions.Regex.Escape(sChar))
         Dim Matches As System.Text.RegularExpressions.MatchCollection
-        Dim Count As Integer
 
         ' Escape makes characters such as "." and "+" count literally. For example,
         ' CountChars("a.b.c", ".") gives 2.

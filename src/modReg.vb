@@ -398,7 +398,7 @@ Module modReg
     ''' returns Nothing.
     ''' </summary>
     Function GetAllRegSettings(ByVal sRegRoot As String, ByVal sRegValue As String) As String()
-        Dim i, j As Integer
+        Dim i As Integer
         Dim oRegRoot As Microsoft.Win32.RegistryKey
         Dim sReturn(), sTempReturn As String
 
