@@ -41,8 +41,8 @@
         ' maybe more than one first name before the lastname if more than an email address is preset
 
         Dim sVCard As New vCard
-        Dim a As Boolean
-        Dim e As String
+        Dim bMatched As Boolean
+        Dim sLine As String
         Dim S As String
         Dim iNumLines As Integer
         Dim X As Integer
@@ -73,38 +73,38 @@
             'Not necessary if at least five lines, but doesn't hurt
             X = 0
             If bDebugMode Then DebugLogDetails("Enter Strip Fillers")
-            ' For Each hands out a copy of each element, so clearing e alone would not change the
-            ' array; X tracks the index so that sLines(X) can be cleared too.
-            For Each e In sLines
-                If IsStringSingleCharacter(e) Then
-                    e = Nothing
+            ' For Each hands out a copy of each element, so clearing sLine alone would not change
+            ' the array; X tracks the index so that sLines(X) can be cleared too.
+            For Each sLine In sLines
+                If IsStringSingleCharacter(sLine) Then
+                    sLine = Nothing
                     sLines(X) = Nothing
                 End If
 
-                If Not e Is Nothing Then
+                If Not sLine Is Nothing Then
                     ' A line that contains an e-mail or web marker but no such address is dropped
                     ' here, before the main loop, so it can never be guessed as a title, company or
                     ' address. A line with the address is left for the main loop to read.
                     For Each S In sEmailStrings
-                        If Trim$(e).IndexOf(S) > -1 AndAlso ExtractEmail(e) = Nothing Then
-                            e = Nothing
+                        If Trim$(sLine).IndexOf(S) > -1 AndAlso ExtractEmail(sLine) = Nothing Then
+                            sLine = Nothing
                             sLines(X) = Nothing
                             Exit For
                         End If
                     Next
                 End If
 
-                If Not e Is Nothing Then
+                If Not sLine Is Nothing Then
                     For Each S In sWebStrings
-                        If Trim$(e).IndexOf(S) > -1 AndAlso ExtractURL(e) = Nothing Then
-                            e = Nothing
+                        If Trim$(sLine).IndexOf(S) > -1 AndAlso ExtractURL(sLine) = Nothing Then
+                            sLine = Nothing
                             sLines(X) = Nothing
                             Exit For
                         End If
                     Next
                 End If
                 X += 1
-            Next e
+            Next sLine
             If bDebugMode Then DebugLogDetails("Leave Strip Fillers")
 
             X = 0
@@ -112,44 +112,44 @@
             ' One line can fill several fields, such as an e-mail and a phone number. Any line
             ' that matched anything is cleared afterwards, so only unrecognised lines reach the
             ' guessing and address steps.
-            For Each e In sLines                        ' go through each line of the signature
+            For Each sLine In sLines                    ' go through each line of the signature
                 S = Nothing
-                a = False
+                bMatched = False
                 ' This skips both cleared entries and empty strings.
-                If Not e Is Nothing And e <> Nothing Then
-                    S = ExtractEmail(e)
+                If Not sLine Is Nothing And sLine <> Nothing Then
+                    S = ExtractEmail(sLine)
                     If S <> Nothing Then
                         sVCard.Email = S
-                        a = True
+                        bMatched = True
                     End If
 
-                    S = ExtractURL(e)
+                    S = ExtractURL(sLine)
                     If S <> Nothing Then
                         sVCard.URL = S
-                        a = True
+                        bMatched = True
                     End If
 
                     ' The extracted value is used only to test whether the line holds a phone
                     ' number. ReadMultipleNumbers then sorts the numbers into work, pager, mobile,
                     ' fax and home.
-                    If Not ExtractPhoneNumber(e, lMinPhone) Is Nothing Then
-                        ReadMultipleNumbers(e, sVCard, sPhoneWorkStrings, sPagerStrings, sPhoneMobileStrings, sPhoneFaxStrings, sPhoneHomeStrings)
-                        a = True
+                    If Not ExtractPhoneNumber(sLine, lMinPhone) Is Nothing Then
+                        ReadMultipleNumbers(sLine, sVCard, sPhoneWorkStrings, sPagerStrings, sPhoneMobileStrings, sPhoneFaxStrings, sPhoneHomeStrings)
+                        bMatched = True
                     End If
 
                     Dim TypeOfData As Integer
-                    TypeOfData = FindKnownData(e, sVCard, sTitleStrings, sCompanyStrings)
+                    TypeOfData = FindKnownData(sLine, sVCard, sTitleStrings, sCompanyStrings)
                     If TypeOfData <> LineTypes.Unknown Then
 
-                        a = True
+                        bMatched = True
                     End If
 
                 End If
                 ' Clearing matched lines here keeps them out of the fixed-position guesses and the
                 ' address block below.
-                If a Then sLines(X) = Nothing
+                If bMatched Then sLines(X) = Nothing
                 X += 1
-            Next e
+            Next sLine
             If bDebugMode Then DebugLogDetails("Leave Main Loop")
 
             'Guess Title, Copmpany, and Address
