@@ -25,7 +25,7 @@ Option Explicit On
             oCreateParams.ExStyle = oCreateParams.ExStyle Or 128
 
             Return oCreateParams
-            'Hide from Taskbar, without this Explorer would hide te Currently running Form
+            'Hide from Taskbar, without this Explorer would hide the currently running form
         End Get
     End Property
 

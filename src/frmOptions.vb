@@ -95,7 +95,7 @@ Private Sub frmOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.F
 
         ' KeyPreview is on, so Enter and Escape reach the form even when a check box has focus.
         ' Enter acts like Close and Escape like Cancel.
-        If e.KeyChar = Chr(13) Then  'retrun key is pressed
+        If e.KeyChar = Chr(13) Then  'return key is pressed
             SaveSettings()
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
@@ -184,7 +184,7 @@ Private Sub frmOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.F
     ''' <summary>
     ''' Handles the Close button: it saves, then closes with OK.
     ''' </summary>
-    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
+    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         'save settings
         SaveSettings()
         Me.DialogResult = System.Windows.Forms.DialogResult.OK

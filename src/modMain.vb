@@ -152,7 +152,7 @@
             Next sLine
             If bDebugMode Then DebugLogDetails("Leave Main Loop")
 
-            'Guess Title, Copmpany, and Address
+            'Guess Title, Company, and Address
 
             Select Case iGuessType
 
