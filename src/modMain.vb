@@ -44,7 +44,6 @@
         Dim bMatched As Boolean
         Dim sLine As String
         Dim S As String
-        Dim iNumLines As Integer
         Dim X As Integer
 
         If bDebugMode Then DebugLogDetails("Enter")
@@ -55,9 +54,6 @@
             ' later passes can treat it as a title, company or address line.
             sVCard.FullName = sLines(0) ' the caller does real processing since it will do it twice if necessary so avoid double processing
             sLines(0) = Nothing         ' remove line from processing
-
-            iNumLines = sLines.Length
-            X = 0
 
             'Data is as follows:
             'Line2: Desired title
