@@ -152,7 +152,6 @@ Option Explicit On
     End Sub
 
     Private Sub Launch()
-
         Try
             If mainWindow Is Nothing Then
                 mainWindow = New frmMain

@@ -542,7 +542,6 @@ Imports System.Runtime.InteropServices
     End Sub
 
     Public Sub PasteData()
-
         If bDebugMode Then DebugLogDetails(Nothing)
 
         ' If the germ you were culturing in that petri dish attacks...
