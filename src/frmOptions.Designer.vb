@@ -167,8 +167,6 @@ Partial Class frmOptions
         '
         'chkLoadWithWindows
         '
-        Me.chkLoadWithWindows.Checked = True
-        Me.chkLoadWithWindows.CheckState = System.Windows.Forms.CheckState.Checked
         Me.chkLoadWithWindows.ForeColor = System.Drawing.SystemColors.WindowText
         Me.chkLoadWithWindows.Location = New System.Drawing.Point(12, 24)
         Me.chkLoadWithWindows.Name = "chkLoadWithWindows"

@@ -220,6 +220,11 @@ Public Class JobTests
         End Using
         Assert.Equal("False", GetRegSetting(REG_ROOT, "2Spaces", "?"))
         Assert.Null(Registry.CurrentUser.OpenSubKey(REGKEY_STARTUP).GetValue(Application.ProductName))
+        Using options As New frmOptions
+            options.Show()
+            Assert.False(options.chkLoadWithWindows.Checked)
+        End Using
+        Assert.False(bLoadWithWindows)
         form.Close()
     End Sub
 
